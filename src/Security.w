@@ -1,0 +1,1 @@
+Security W file
