@@ -86,7 +86,7 @@ Error_Handler:
 
             frmActProduct.fso = CreateObject("Scripting.FileSystemObject")
             frmActProduct.drv = frmActProduct.fso.GetDrive(frmActProduct.PrimaryDrive.ToString)
-            frmActProduct.HDSerialNumber = Left(Hex(frmActProduct.drv.SerialNumber), 4) & "-" & Right(Hex(frmActProduct.drv.SerialNumber), 4)
+            frmActProduct.HDSerialNumber = Left(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4) & "-" & Right(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4)
             frmActProduct.fso = Nothing
             frmActProduct.drv = Nothing
 
@@ -209,7 +209,7 @@ Error_Handler:
 
         frmActProduct.fso = CreateObject("Scripting.FileSystemObject")
         frmActProduct.drv = frmActProduct.fso.GetDrive(frmActProduct.PrimaryDrive.ToString)
-        frmActProduct.HDSerialNumber = Left(Hex(frmActProduct.drv.SerialNumber), 4) & "-" & Right(Hex(frmActProduct.drv.SerialNumber), 4)
+        frmActProduct.HDSerialNumber = Left(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4) & "-" & Right(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4)
         frmActProduct.fso = Nothing
         frmActProduct.drv = Nothing
 

@@ -55,11 +55,11 @@ Module SetupFiles
 
             frmActProduct.fso = CreateObject(sFso)
             frmActProduct.drv = frmActProduct.fso.GetDrive(frmActProduct.PrimaryDrive.ToString)
-            ' Hex of serial &H1A2B3C4D is "1A2B3C4D", giving "1A2B" & sHyphen & "3C4D". With fewer
-            ' than eight hex digits the halves overlap, so "5A3" gives "5A3" & sHyphen & "5A3".
-            frmActProduct.HDSerialNumber = Left(Hex(frmActProduct.drv.SerialNumber), 4) _
+            ' Hex of serial &H1A2B3C4D is "1A2B3C4D", giving "1A2B" & sHyphen & "3C4D". Fewer than
+            ' eight hex digits are padded with leading zeros, so &H5A3 gives "0000" & sHyphen & "05A3".
+            frmActProduct.HDSerialNumber = Left(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4) _
                             & sHyphen _
-                            & Right(Hex(frmActProduct.drv.SerialNumber), 4)
+                            & Right(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4)
 
             frmActProduct.fso = Nothing
             frmActProduct.drv = Nothing
@@ -243,9 +243,9 @@ nosuch:
         frmActProduct.fso = CreateObject(sFso)
         frmActProduct.drv = frmActProduct.fso.GetDrive(frmActProduct.PrimaryDrive.ToString)
 
-        frmActProduct.HDSerialNumber = Left(Hex(frmActProduct.drv.SerialNumber), 4) _
+        frmActProduct.HDSerialNumber = Left(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4) _
                         & sHyphen _
-                        & Right(Hex(frmActProduct.drv.SerialNumber), 4)
+                        & Right(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4)
         frmActProduct.fso = Nothing
         frmActProduct.drv = Nothing
 
