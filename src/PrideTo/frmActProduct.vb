@@ -4,7 +4,7 @@ Namespace PrideTo
 Class frmActProduct
     Public Shared UserDeskTop As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & IO.Path.DirectorySeparatorChar
     Public Shared MyUserLib As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Security") & IO.Path.DirectorySeparatorChar
-    Public Shared zPfMstr As String = AppDomain.CurrentDomain.BaseDirectory
+    Public Shared zPfMstr As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
     Public Shared PrimaryDrive As String = IO.Path.GetPathRoot(zPfMstr)
 
     Public Shared zLicense As String = "Security.lic"
