@@ -109,6 +109,11 @@ Public Class SetupTests
         Assert.False(WithBoxesClosed(AddressOf SetupFiles.SetupFilesOk))
         Assert.True(DesktopIsEmpty())
         Assert.Equal({frmActProduct.zAPPsVersion, frmActProduct.zAPPsVersion}, BoxTitles)
+
+        ' A drive that is not ready fails while the activation file is on the desktop: it is removed.
+        Environment.SetEnvironmentVariable("VOLUME_SERIAL", Nothing)
+        Assert.False(WithBoxesClosed(AddressOf SetupFiles.SetupFilesOk))
+        Assert.True(DesktopIsEmpty())
     End Sub
 
     <Fact>
