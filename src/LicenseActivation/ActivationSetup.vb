@@ -1,6 +1,5 @@
 Imports Microsoft.Win32
 Imports System.IO
-Imports System.Reflection
 Imports System.Security.Permissions
 Imports PrideTo
 

@@ -1,7 +1,6 @@
 Option Explicit On
 Imports System.IO
 Imports System.Security.Permissions
-Imports System.Security
 
 Namespace PrideTo
 Module SetupFiles
