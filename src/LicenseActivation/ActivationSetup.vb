@@ -84,7 +84,7 @@ Error_Handler:
             End If
 
             frmActProduct.fso = CreateObject("Scripting.FileSystemObject")
-            frmActProduct.drv = frmActProduct.fso.GetDrive(frmActProduct.PrimaryDrive.ToString)
+            frmActProduct.drv = frmActProduct.fso.GetDrive(frmActProduct.PrimaryDrive)
             frmActProduct.HDSerialNumber = Left(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4) & "-" & Right(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4)
             frmActProduct.fso = Nothing
             frmActProduct.drv = Nothing
@@ -207,7 +207,7 @@ Error_Handler:
     Public Function ReadDriveSerial() As Boolean
 
         frmActProduct.fso = CreateObject("Scripting.FileSystemObject")
-        frmActProduct.drv = frmActProduct.fso.GetDrive(frmActProduct.PrimaryDrive.ToString)
+        frmActProduct.drv = frmActProduct.fso.GetDrive(frmActProduct.PrimaryDrive)
         frmActProduct.HDSerialNumber = Left(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4) & "-" & Right(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4)
         frmActProduct.fso = Nothing
         frmActProduct.drv = Nothing

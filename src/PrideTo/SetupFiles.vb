@@ -53,7 +53,7 @@ Module SetupFiles
             End If
 
             frmActProduct.fso = CreateObject(sFso)
-            frmActProduct.drv = frmActProduct.fso.GetDrive(frmActProduct.PrimaryDrive.ToString)
+            frmActProduct.drv = frmActProduct.fso.GetDrive(frmActProduct.PrimaryDrive)
             ' Hex of serial &H1A2B3C4D is "1A2B3C4D", giving "1A2B" & sHyphen & "3C4D". Fewer than
             ' eight hex digits are padded with leading zeros, so &H5A3 gives "0000" & sHyphen & "05A3".
             frmActProduct.HDSerialNumber = Left(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4) _
@@ -240,7 +240,7 @@ nosuch:
     'Collect and or update System Parameters for this Program
     Public Function GetDriveId() As Boolean
         frmActProduct.fso = CreateObject(sFso)
-        frmActProduct.drv = frmActProduct.fso.GetDrive(frmActProduct.PrimaryDrive.ToString)
+        frmActProduct.drv = frmActProduct.fso.GetDrive(frmActProduct.PrimaryDrive)
 
         frmActProduct.HDSerialNumber = Left(Hex(frmActProduct.drv.SerialNumber).PadLeft(8, "0"c), 4) _
                         & sHyphen _
