@@ -230,11 +230,11 @@ nosuch:
     ''' </summary>
     Private Function GetPword() As String
         Dim zPword As String
-        Dim x As New Simple3Des("YOUR_ENCRYPTION_KEY")
+        Dim zSimple3Des As New Simple3Des("YOUR_ENCRYPTION_KEY")
         zPword = CStr(My.Computer.Registry.GetValue(frmActProduct.HKEY_LM_Path, zEmpty, Nothing))
-        Dim y As String = x.DecryptData(zPword)
+        Dim zDecrypted As String = zSimple3Des.DecryptData(zPword)
         zPword = Nothing
-        Return y
+        Return zDecrypted
     End Function
 
     'Collect and or update System Parameters for this Program
